@@ -59,7 +59,7 @@ Partial Class UploadForm
         Me.MaximizeBox = False
         Me.Name = "UploadForm"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Выгрузка данных"
+        Me.Text = "Выгрузка"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
