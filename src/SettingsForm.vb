@@ -45,7 +45,7 @@ Public Class SettingsForm
         ' The request blocks the UI thread, so DoEvents lets the status label repaint first.
         Application.DoEvents()
 
-        Dim command As String = "id=" + MainForm.clinicN + "&code=" + MainForm.CPU
+        Dim command As String = "id=" & MainForm.clinicN & "&code=" & MainForm.CPU
 
         Dim data As Byte() = Encoding.UTF8.GetBytes(command)
 
