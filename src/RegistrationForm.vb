@@ -47,7 +47,6 @@ Public Class RegistrationForm
 
     ' Only the breeds of the chosen kind are offered.
     Private Sub kind_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kind.SelectedIndexChanged
-        If Breeds Is Nothing Then Return
         Breeds.DefaultView.RowFilter = "kind = " & If(kind.SelectedIndex < 0, -1, kind.SelectedValue)
         breed.SelectedIndex = -1
     End Sub
