@@ -139,8 +139,9 @@ Public Class MainForm
             SqlCom.ExecuteNonQuery()
             Dim row As XElement
             For Each row In xmlServerKinds.Element("kinds").Elements("kind")
-                ' Doubling single quotes keeps the values inside Jet string literals.
-                makeRequest("INSERT INTO `kinds` (`id`, `title`, `translate`) VALUES ('" & row.Attribute("id").Value.Replace("'", "''") & "', '" & row.Value.Replace("'", "''") & "', '" & row.Attribute("translate").Value.Replace("'", "''") & "')")
+                ' Doubling single quotes keeps the values inside Jet string literals. A failed insert
+                ' keeps the old version, so the list is reloaded at the next start.
+                If Not makeRequest("INSERT INTO `kinds` (`id`, `title`, `translate`) VALUES ('" & row.Attribute("id").Value.Replace("'", "''") & "', '" & row.Value.Replace("'", "''") & "', '" & row.Attribute("translate").Value.Replace("'", "''") & "')") Then newV = curV
             Next
 
 
@@ -165,7 +166,7 @@ Public Class MainForm
             SqlCom.ExecuteNonQuery()
             Dim row As XElement
             For Each row In xmlServerBreeds.Element("breeds").Elements("breed")
-                makeRequest("INSERT INTO `breeds` (`id`, `kind`, `title`) VALUES ('" & row.Attribute("id").Value.Replace("'", "''") & "', '" & row.Attribute("kind").Value.Replace("'", "''") & "','" & row.Value.Replace("'", "''") & "')")
+                If Not makeRequest("INSERT INTO `breeds` (`id`, `kind`, `title`) VALUES ('" & row.Attribute("id").Value.Replace("'", "''") & "', '" & row.Attribute("kind").Value.Replace("'", "''") & "','" & row.Value.Replace("'", "''") & "')") Then newV = curV
             Next
 
 
@@ -175,7 +176,8 @@ Public Class MainForm
         Dim newBA As Single = newV
 
 
-        ' Both saved versions come from the server, even for a list that was not reloaded.
+        ' Both saved versions come from the server, even for a list that was not reloaded. A list
+        ' with a failed insert keeps its old version.
         If IsUpdate = True Then
             ' Обновляем версии
             Dim xmlU As New XDocument( _
@@ -281,17 +283,19 @@ Public Class MainForm
     End Function
 
     ''' <summary>
-    ''' Errors are shown in a message box and not rethrown. SqlCom still holds the failed command
-    ''' afterwards.
+    ''' Errors are shown in a message box and not rethrown, and the result is False. SqlCom still
+    ''' holds the failed command afterwards.
     ''' </summary>
-    Public Sub makeRequest(ByVal request As String)
+    Public Function makeRequest(ByVal request As String) As Boolean
         Try
             SqlCom = New OleDbCommand(request, Connection)
             SqlCom.ExecuteNonQuery()
+            Return True
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return False
         End Try
-    End Sub
+    End Function
 
     Public Sub fillGrid(ByVal request As String)
 
@@ -452,12 +456,16 @@ Public Class MainForm
             BannerText = myReg.Replace(BannerText, replace, 32)
             IO.File.WriteAllText(My.Application.Info.DirectoryPath & "\cache\index.html", BannerText)
 
-            ' Removes the previous jpg or gif banner before the new one is saved.
+            ' Removes the previous jpg or gif banner, or one of the new type, before the new one is
+            ' saved, as the download does not overwrite.
             If IO.File.Exists(My.Application.Info.DirectoryPath & "\cache\banner.jpg") Then
                 IO.File.Delete(My.Application.Info.DirectoryPath & "\cache\banner.jpg")
             End If
             If IO.File.Exists(My.Application.Info.DirectoryPath & "\cache\banner.gif") Then
                 IO.File.Delete(My.Application.Info.DirectoryPath & "\cache\banner.gif")
+            End If
+            If IO.File.Exists(BannerPath) Then
+                IO.File.Delete(BannerPath)
             End If
 
             My.Computer.Network.DownloadFile(BannerSource, BannerPath)

@@ -166,7 +166,7 @@ Public Class SettingsForm
         ' The trimmed address is written back, so the saved value has no surrounding spaces.
         TextBox1.Text = TextBox1.Text.Trim()
         Dim validate As Boolean = False
-        If Not Regex.Match(TextBox1.Text, "^(^https?:\/\/)([a-zA-Z\-]+\.)+\w+/$").Success Then
+        If Not Regex.Match(TextBox1.Text, "^(^https?:\/\/)([a-zA-Z0-9\-]+\.)+\w+(:\d+)?(\/[^\/\s]+)*/$").Success Then
             Label3.Text = "Введите корректный адрес сервера, например: http://www.registry.example/"
             validate = True
         End If

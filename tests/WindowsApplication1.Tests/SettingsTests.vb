@@ -19,7 +19,7 @@ Public Class SettingsTests
                                                   form.TextBox2.Text = "upload2"
                                                   form.Button1.PerformClick()
                                                   seen.AddRange({form.Label3.Text, form.Label6.Text, IO.File.ReadAllText(file)})
-                                                  form.TextBox1.Text = " http://portal.example/ "
+                                                  form.TextBox1.Text = " http://portal2.example:8080/registry/ "
                                                   form.TextBox2.Text = "a-send"
                                                   form.Button1.PerformClick()
                                                   seen.Add(form.Button1.Text)
@@ -30,7 +30,7 @@ Public Class SettingsTests
                    End Sub)
         Assert.Equal({"Введите корректный адрес сервера, например: http://www.registry.example/", "Введите корректное имя скрипта, например: a-upload", before, "Сохранено"}, seen)
         Dim settings = XDocument.Load(file).Root
-        Assert.Equal({"http://portal.example/", "a-send", "4", "4"}, settings.Elements().Select(Function(e) e.Value))
+        Assert.Equal({"http://portal2.example:8080/registry/", "a-send", "4", "4"}, settings.Elements().Select(Function(e) e.Value))
     End Sub
 
     ' Starts online through the portal stand-in, then presses the backup tab's button, answering

@@ -47,6 +47,15 @@ Public Class StartTests
             Db("DELETE FROM kinds WHERE id = 3")
             OnUiThread(Sub() Program().Show())
             Assert.Equal(2, Db("SELECT * FROM kinds").Rows.Count)
+
+            ' A kind that fails to insert keeps the kinds' old version, for a reload at the next start.
+            Reset(0, "DROP TABLE kinds; CREATE TABLE kinds (id INTEGER, title TEXT, translate TEXT CHECK (translate <> 'horse'));")
+            OnUiThread(Sub()
+                           WhenShown("WindowsApplication1", Sub(box) box.Close())
+                           Program().Show()
+                       End Sub)
+            settings = XDocument.Load(Path.Combine(Folder, "settings.xml")).Root
+            Assert.Equal({"0", "5"}, {settings.Element("versionKinds").Value, settings.Element("versionBreeds").Value})
         Finally
             portal.Kill()
         End Try
