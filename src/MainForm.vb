@@ -150,7 +150,7 @@ Public Class MainForm
 
         End If
         ' Keeps the server's kinds version, because newV is reused for breeds.
-        Dim newBP As Single = newV
+        Dim newKindsVersion As Single = newV
         ' Работаем с породами
         curV = xmlSettings.Element("Settings").Element("versionBreeds").Value
         newV = xmlServerVersions.Element("Settings").Element("versionBreeds").Value
@@ -173,7 +173,7 @@ Public Class MainForm
             MyLabel.Text = "Породы животных:  обновление завершено"
             Application.DoEvents()
         End If
-        Dim newBA As Single = newV
+        Dim newBreedsVersion As Single = newV
 
 
         ' Both saved versions come from the server, even for a list that was not reloaded. A list
@@ -189,8 +189,8 @@ Public Class MainForm
           New XElement("Settings", _
           New XElement("server", xmlSettings.Element("Settings").Element("server").Value), _
           New XElement("script", xmlSettings.Element("Settings").Element("script").Value), _
-          New XElement("versionKinds", newBP), _
-          New XElement("versionBreeds", newBA) _
+          New XElement("versionKinds", newKindsVersion), _
+          New XElement("versionBreeds", newBreedsVersion) _
           ) _
       )
 
@@ -433,10 +433,8 @@ Public Class MainForm
 
             Dim BannerText As String = WebBrowser1.DocumentText
             ' Наводим красоту в виде подмены ссылки
-            Dim search, replace As String
             Dim BannerSource As String = WebBrowser1.Document.GetElementById("banner").GetAttribute("src")
             Dim BannerNewType As String = WebBrowser1.Document.GetElementById("banner").GetAttribute("name")
-            Dim NewAlt As String = WebBrowser1.Document.GetElementById("banner").GetAttribute("alt")
             ' CacheDir ends with a separator, so a sibling folder such as "cache2" cannot pass the
             ' prefix test below.
             Dim CacheDir As String = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\cache") & IO.Path.DirectorySeparatorChar
@@ -446,14 +444,11 @@ Public Class MainForm
             If Not BannerPath.StartsWith(CacheDir, StringComparison.OrdinalIgnoreCase) Then
                 Return
             End If
-            replace = "src='banner." & BannerNewType & "'"
 
             ' Only single-quoted src attributes match, and at most 32 of them are rewritten to the
             ' local banner file.
-            search = "src='(.*?)'"
-
-            Dim myReg As New System.Text.RegularExpressions.Regex(search, System.Text.RegularExpressions.RegexOptions.Singleline)
-            BannerText = myReg.Replace(BannerText, replace, 32)
+            Dim myReg As New System.Text.RegularExpressions.Regex("src='(.*?)'", System.Text.RegularExpressions.RegexOptions.Singleline)
+            BannerText = myReg.Replace(BannerText, "src='banner." & BannerNewType & "'", 32)
             IO.File.WriteAllText(My.Application.Info.DirectoryPath & "\cache\index.html", BannerText)
 
             ' Removes the previous jpg or gif banner, or one of the new type, before the new one is
