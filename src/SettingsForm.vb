@@ -105,45 +105,45 @@ Public Class SettingsForm
             For Each animal As XmlNode In xanimals
                 Try
                     ' Every reloaded row gets status 1.
-                    Dim cmdGet As New OleDb.OleDbCommand("INSERT INTO `animals` (`chip`, `nick`, `kind`, `breed`, `sex`, `birthday`, `color`, `o_name`, `o_address`, `o_passport`, `o_email`, `o_phone`, `o_desc`, `o_before`, `date_local`, `status`) VALUES (@chip, @nick, @kind, @breed, @sex, @birthday, @color, @o_name, @o_address, @o_passport, @o_email, @o_phone, @o_desc, @o_before, @date_local, 1)", MainForm.Connection)
+                    Dim cmdInsert As New OleDb.OleDbCommand("INSERT INTO `animals` (`chip`, `nick`, `kind`, `breed`, `sex`, `birthday`, `color`, `o_name`, `o_address`, `o_passport`, `o_email`, `o_phone`, `o_desc`, `o_before`, `date_local`, `status`) VALUES (@chip, @nick, @kind, @breed, @sex, @birthday, @color, @o_name, @o_address, @o_passport, @o_email, @o_phone, @o_desc, @o_before, @date_local, 1)", MainForm.Connection)
 
-                    cmdGet.Parameters.Add("@chip", OleDbType.VarChar, 15)
+                    cmdInsert.Parameters.Add("@chip", OleDbType.VarChar, 15)
                     ' GetNamedItem returns Nothing for a missing attribute, so the exception is
                     ' caught below. That record is skipped after a message box and the loop goes
                     ' on.
-                    cmdGet.Parameters("@chip").Value = animal.Attributes.GetNamedItem("chip").Value
-                    cmdGet.Parameters.Add("@nick", OleDbType.VarChar, 100)
+                    cmdInsert.Parameters("@chip").Value = animal.Attributes.GetNamedItem("chip").Value
+                    cmdInsert.Parameters.Add("@nick", OleDbType.VarChar, 100)
                     ' The nickname comes from the element text, and all other fields come from
                     ' attributes.
-                    cmdGet.Parameters("@nick").Value = animal.InnerText
-                    cmdGet.Parameters.Add("@kind", OleDbType.Integer, 3)
-                    cmdGet.Parameters("@kind").Value = animal.Attributes.GetNamedItem("kind").Value
-                    cmdGet.Parameters.Add("@breed", OleDbType.Integer, 5)
-                    cmdGet.Parameters("@breed").Value = animal.Attributes.GetNamedItem("breed").Value
-                    cmdGet.Parameters.Add("@sex", OleDbType.Integer, 1)
-                    cmdGet.Parameters("@sex").Value = animal.Attributes.GetNamedItem("sex").Value
-                    cmdGet.Parameters.Add("@birthday", OleDbType.Date)
-                    cmdGet.Parameters("@birthday").Value = animal.Attributes.GetNamedItem("birthday").Value
-                    cmdGet.Parameters.Add("@color", OleDbType.VarChar, 50)
-                    cmdGet.Parameters("@color").Value = animal.Attributes.GetNamedItem("color").Value
-                    cmdGet.Parameters.Add("@o_name", OleDbType.VarChar, 200)
-                    cmdGet.Parameters("@o_name").Value = animal.Attributes.GetNamedItem("o_name").Value
-                    cmdGet.Parameters.Add("@o_address", OleDbType.VarChar, 255)
-                    cmdGet.Parameters("@o_address").Value = animal.Attributes.GetNamedItem("o_address").Value
-                    cmdGet.Parameters.Add("@o_passport", OleDbType.VarChar, 255)
-                    cmdGet.Parameters("@o_passport").Value = animal.Attributes.GetNamedItem("o_passport").Value
-                    cmdGet.Parameters.Add("@o_email", OleDbType.VarChar, 50)
-                    cmdGet.Parameters("@o_email").Value = animal.Attributes.GetNamedItem("o_email").Value
-                    cmdGet.Parameters.Add("@o_phone", OleDbType.VarChar, 50)
-                    cmdGet.Parameters("@o_phone").Value = animal.Attributes.GetNamedItem("o_phone").Value
-                    cmdGet.Parameters.Add("@o_desc", OleDbType.VarChar, 255)
-                    cmdGet.Parameters("@o_desc").Value = animal.Attributes.GetNamedItem("o_desc").Value
-                    cmdGet.Parameters.Add("@o_before", OleDbType.VarChar, 255)
-                    cmdGet.Parameters("@o_before").Value = animal.Attributes.GetNamedItem("o_before").Value
-                    cmdGet.Parameters.Add("@date_local", OleDbType.Date)
-                    cmdGet.Parameters("@date_local").Value = animal.Attributes.GetNamedItem("date_local").Value
+                    cmdInsert.Parameters("@nick").Value = animal.InnerText
+                    cmdInsert.Parameters.Add("@kind", OleDbType.Integer, 3)
+                    cmdInsert.Parameters("@kind").Value = animal.Attributes.GetNamedItem("kind").Value
+                    cmdInsert.Parameters.Add("@breed", OleDbType.Integer, 5)
+                    cmdInsert.Parameters("@breed").Value = animal.Attributes.GetNamedItem("breed").Value
+                    cmdInsert.Parameters.Add("@sex", OleDbType.Integer, 1)
+                    cmdInsert.Parameters("@sex").Value = animal.Attributes.GetNamedItem("sex").Value
+                    cmdInsert.Parameters.Add("@birthday", OleDbType.Date)
+                    cmdInsert.Parameters("@birthday").Value = animal.Attributes.GetNamedItem("birthday").Value
+                    cmdInsert.Parameters.Add("@color", OleDbType.VarChar, 50)
+                    cmdInsert.Parameters("@color").Value = animal.Attributes.GetNamedItem("color").Value
+                    cmdInsert.Parameters.Add("@o_name", OleDbType.VarChar, 200)
+                    cmdInsert.Parameters("@o_name").Value = animal.Attributes.GetNamedItem("o_name").Value
+                    cmdInsert.Parameters.Add("@o_address", OleDbType.VarChar, 255)
+                    cmdInsert.Parameters("@o_address").Value = animal.Attributes.GetNamedItem("o_address").Value
+                    cmdInsert.Parameters.Add("@o_passport", OleDbType.VarChar, 255)
+                    cmdInsert.Parameters("@o_passport").Value = animal.Attributes.GetNamedItem("o_passport").Value
+                    cmdInsert.Parameters.Add("@o_email", OleDbType.VarChar, 50)
+                    cmdInsert.Parameters("@o_email").Value = animal.Attributes.GetNamedItem("o_email").Value
+                    cmdInsert.Parameters.Add("@o_phone", OleDbType.VarChar, 50)
+                    cmdInsert.Parameters("@o_phone").Value = animal.Attributes.GetNamedItem("o_phone").Value
+                    cmdInsert.Parameters.Add("@o_desc", OleDbType.VarChar, 255)
+                    cmdInsert.Parameters("@o_desc").Value = animal.Attributes.GetNamedItem("o_desc").Value
+                    cmdInsert.Parameters.Add("@o_before", OleDbType.VarChar, 255)
+                    cmdInsert.Parameters("@o_before").Value = animal.Attributes.GetNamedItem("o_before").Value
+                    cmdInsert.Parameters.Add("@date_local", OleDbType.Date)
+                    cmdInsert.Parameters("@date_local").Value = animal.Attributes.GetNamedItem("date_local").Value
 
-                    cmdGet.ExecuteNonQuery()
+                    cmdInsert.ExecuteNonQuery()
 
                 Catch ex As Exception
                     MsgBox(ex.ToString)
@@ -165,19 +165,19 @@ Public Class SettingsForm
 
         ' The trimmed address is written back, so the saved value has no surrounding spaces.
         TextBox1.Text = TextBox1.Text.Trim()
-        Dim validate As Boolean = False
+        Dim invalid As Boolean = False
         If Not Regex.Match(TextBox1.Text, "^(^https?:\/\/)([a-zA-Z0-9\-]+\.)+\w+(:\d+)?(\/[^\/\s]+)*/$").Success Then
             Label3.Text = "Введите корректный адрес сервера, например: http://www.registry.example/"
-            validate = True
+            invalid = True
         End If
         ' Only letters, hyphens and underscores are allowed, so digits and an empty name are
         ' rejected.
         If Not Regex.Match(TextBox2.Text, "^[a-zA-Z\-_]+$").Success Then
             Label6.Text = "Введите корректное имя скрипта, например: a-upload"
-            validate = True
+            invalid = True
         End If
 
-        If Not validate Then
+        If Not invalid Then
 
             'Формируем файл настроек
             Dim settings As New XDocument(New XDeclaration("1.0", "utf-8", Nothing))
